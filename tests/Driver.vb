@@ -1,6 +1,3 @@
-Imports System.IO
-Imports System.Reflection
-
 <Assembly: CollectionBehavior(DisableTestParallelization:=True, MaxParallelThreads:=1)>
 
 ''' <summary>

@@ -1,6 +1,3 @@
-Imports System.IO
-Imports System.Reflection
-
 ''' <summary>
 ''' Form1 の仕事を、プログラムが作る既定の Form1（My.Forms）のボタンとメニューから試す。
 ''' ダイアログには Answerer がタイマーから答える。
