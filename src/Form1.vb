@@ -53,12 +53,16 @@ Public Class Form1
         Me.Visible = False
     End Sub
     ''' <summary>
-    ''' A running watcher keeps its old Path; only the next kanshi_start uses the new folder.
+    ''' A running watcher is moved to the new folder and the list follows it.
     ''' </summary>
     Public Sub formreload()
         'フォームに変更が合ったら初期化。
         faxfolder = My.Settings.faxfolderpath
         merody = My.Settings.voice
+        If watcher IsNot Nothing Then
+            watcher.Path = faxfolder
+            Me.filelistrenew(faxfolder)
+        End If
     End Sub
 
     '開始ボタン
@@ -108,6 +112,11 @@ Public Class Form1
     End Sub
     Private Sub kanshi_start()
         '監視を開始する
+        'フォルダが見つからない（ネットワークドライブが未接続など）ときは知らせて、監視しない。
+        If Not System.IO.Directory.Exists(faxfolder) Then
+            MsgBox("監視するフォルダ「" & faxfolder & "」が見つかりません。")
+            Exit Sub
+        End If
 
         watcher = New System.IO.FileSystemWatcher
 
@@ -288,8 +297,8 @@ Public Class Form1
     Private Sub soundstart()
         '音声を読み込み再生
         merody = My.Settings.voice '設定
-        ' Any value of setting a other than "web" or "beep" plays no sound.
-        If My.Settings.a = "web" Then
+        ' Any value of setting a other than "web" or "beep" plays no sound, nor does a missing wav file.
+        If My.Settings.a = "web" AndAlso System.IO.File.Exists(merody) Then
             My.Computer.Audio.Play(merody, AudioPlayMode.Background)
         ElseIf My.Settings.a = "beep" Then
             Console.Beep()
@@ -318,10 +327,12 @@ Public Class Form1
             'フォルダを指定してそこに移動
 
             Dim files() As String = Nothing
-            For i As Integer = 0 To ListBox1.SelectedItems.Count - 1
+            ' メッセージの間に監視の知らせで一覧が作り直されるので、選択を先に写しておく。
+            Dim selected As New ArrayList(ListBox1.SelectedItems)
+            For i As Integer = 0 To selected.Count - 1
                 ReDim Preserve files(i)
                 '選択したファイル名を取得
-                files(i) = ListBox1.SelectedItems(i)
+                files(i) = selected(i)
 
                 Try
                     ' Each file is tried on its own; only IOException is caught, so any other
@@ -342,10 +353,12 @@ Public Class Form1
 
 
         Dim files() As String = Nothing
-        For i As Integer = 0 To ListBox1.SelectedItems.Count - 1
+        ' 入力ボックスの間に監視の知らせで一覧が作り直されるので、選択を先に写しておく。
+        Dim selected As New ArrayList(ListBox1.SelectedItems)
+        For i As Integer = 0 To selected.Count - 1
             ReDim Preserve files(i)
             '選択したファイル名を取得
-            files(i) = ListBox1.SelectedItems(i)
+            files(i) = selected(i)
 
             Dim changename As String
             'inputboxで新しい名前を取り込む。
@@ -371,10 +384,12 @@ Public Class Form1
         Me.WebBrouserclear() ' ⇒ プレビューモードを開放
 
         Dim files() As String = Nothing
-        For i As Integer = 0 To ListBox1.SelectedItems.Count - 1
+        ' メッセージの間に監視の知らせで一覧が作り直されるので、選択を先に写しておく。
+        Dim selected As New ArrayList(ListBox1.SelectedItems)
+        For i As Integer = 0 To selected.Count - 1
             ReDim Preserve files(i)
             '選択したファイル名を取得
-            files(i) = ListBox1.SelectedItems(i)
+            files(i) = selected(i)
 
             'ファイルを削除する
             Try

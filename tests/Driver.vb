@@ -19,7 +19,8 @@ Friend Class Answerer
     End Sub
 
     Private Sub timer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles timer.Tick
-        For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray()
+        ' 後から開いたものほど上にあるので、上から答える。
+        For Each f As Form In Application.OpenForms.Cast(Of Form).Reverse().ToArray()
             If f.Modal AndAlso f.Visible AndAlso Not Me.answered.Contains(f) Then
                 Me.answered.Add(f)
                 Me.Seen.Add(TextOf(f))

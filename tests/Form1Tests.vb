@@ -77,6 +77,15 @@ Public Class Form1Tests
         Assert.False(My.MyProject.Forms.Form1.Button1.Enabled)
         Assert.False(My.MyProject.Forms.Form1.監視開始ToolStripMenuItem.Enabled)
 
+        ' 保存したフォルダが見つからなければ、知らせて監視せずに開き、監視開始は押せるまま。
+        My.MyProject.Forms.Form1 = Nothing
+        My.Settings.faxfolderpath = folder & "-missing"
+        Using answers As New Answerer()
+            My.MyProject.Forms.Form1.Show()
+            Assert.Equal({"監視するフォルダ「" & folder & "-missing」が見つかりません。"}, answers.Seen)
+        End Using
+        Assert.True(My.MyProject.Forms.Form1.Button1.Enabled)
+
         My.MyProject.Forms.Form1 = Nothing
         My.Settings.faxfolderpath = folder
         Using answers As New Answerer()
@@ -159,6 +168,15 @@ Public Class Form1Tests
         End Using
         Assert.Equal({"a.pdf", "b.pdf", "c.pdf"}, Items(form))
         Assert.True(Pump(Function() File.Exists(sound) AndAlso New FileInfo(sound).Length > 0))
+
+        ' wav ファイルがなくなっていても、音なしで知らせる。
+        My.Settings.voice = Path.Combine(other, "missing.wav")
+        Using answers As New Answerer()
+            File.WriteAllText(Path.Combine(folder, "d.pdf"), "%PDF-1.4")
+            Pump(Function() answers.Seen.Count = 1)
+            Pump(Function() False, 1)
+            Assert.Equal({"新着FAX「d.pdf」を受信ました。"}, answers.Seen)
+        End Using
     End Sub
 
     <Fact>
@@ -207,24 +225,55 @@ Public Class Form1Tests
         End Using
         Assert.Empty(form.ListBox1.Items)
         Assert.True(File.Exists(Path.Combine(other, "a.pdf")) AndAlso File.Exists(Path.Combine(other, "b.pdf")))
+
+        ' 二つ目が移し先にあって移せず、メッセージの間に監視の知らせで一覧が作り直されても、三つ目は移る。
+        For Each name In {"c.pdf", "d.pdf", "e.pdf"}
+            File.WriteAllText(Path.Combine(folder, name), "%PDF-1.4")
+        Next
+        Using New Answerer()
+            Pump(Function() False, 2)
+        End Using
+        Dim kept = CStr(form.ListBox1.Items(1))
+        File.WriteAllText(Path.Combine(other, kept), "")
+        For i = 0 To 2
+            form.ListBox1.SetSelected(i, True)
+        Next
+        Using New Answerer(ChooseFolder(other))
+            form.移動ToolStripMenuItem.PerformClick()
+            Pump(Function() False, 1)
+        End Using
+        Assert.Equal({kept}, Items(form))
     End Sub
 
     <Fact>
     Public Sub RenameTakesAnswerAndEmptyAnswerKeepsName()
+        File.WriteAllText(Path.Combine(folder, "d.pdf"), "%PDF-1.4")
         Dim form = Start()
         form.ListBox1.SetSelected(0, True)
         Using New Answerer(TypeAnswer(""))
             form.名前の変更ToolStripMenuItem.PerformClick()
         End Using
-        Assert.Equal({"a.pdf", "b.pdf"}, Items(form))
+        Assert.Equal({"a.pdf", "b.pdf", "d.pdf"}, Items(form))
 
         form.ListBox1.SetSelected(0, True)
         Using New Answerer(TypeAnswer("c.pdf"))
             form.名前の変更ToolStripMenuItem.PerformClick()
-            Assert.Equal({"b.pdf", "c.pdf"}, Items(form))
+            Assert.Equal({"b.pdf", "c.pdf", "d.pdf"}, Items(form))
             Pump(Function() False, 1)
         End Using
         Assert.True(File.Exists(Path.Combine(folder, "c.pdf")))
+
+        ' 三つを選ぶと、入力ボックスの間に監視の知らせで一覧が作り直されても、三つとも変わる。
+        Dim names As New Queue(Of String)({"x.pdf", "y.pdf", "z.pdf"})
+        Dim answer As Action(Of Form) = Sub(f) If Answerer.Controls(Of TextBox)(f).Any() Then TypeAnswer(names.Dequeue())(f) Else Answerer.Press(f, "OK")
+        For i = 0 To 2
+            form.ListBox1.SetSelected(i, True)
+        Next
+        Using New Answerer(Enumerable.Repeat(answer, 9).ToArray())
+            form.名前の変更ToolStripMenuItem.PerformClick()
+            Assert.Equal({"x.pdf", "y.pdf", "z.pdf"}, Items(form))
+            Pump(Function() False, 1)
+        End Using
     End Sub
 
     <Fact>
