@@ -32,7 +32,7 @@ Public Class Form1
 
             If MsgBox("終了しますか？", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
 
-                Me.WebBrouserclear()
+                Me.WebBrowserclear()
                 ' Disposed so the tray icon does not stay behind after exit.
                 Me.NotifyIcon1.Dispose()
 
@@ -49,7 +49,7 @@ Public Class Form1
         End If
 
     End Sub
-    Private Sub Form1_DowbleClick() Handles Me.DoubleClick
+    Private Sub Form1_DoubleClick() Handles Me.DoubleClick
         Me.Visible = False
     End Sub
     ''' <summary>
@@ -95,7 +95,7 @@ Public Class Form1
         'アプリケーションを終了する
 
         'フォームの終了
-        Me.WebBrouserclear()
+        Me.WebBrowserclear()
         ' End stops the process without raising FormClosing, so the preview and tray icon are
         ' released here first.
         Me.NotifyIcon1.Dispose()
@@ -176,7 +176,7 @@ Public Class Form1
         'カラーを終了色へ変更
         Me.Button1.Enabled = True
         Me.Button2.Enabled = False
-        Me.WebBrouserclear()
+        Me.WebBrowserclear()
         ' Cleared so no names from the unwatched folder remain selectable for move, rename or
         ' delete.
         Me.ListBox1.Items.Clear()
@@ -222,7 +222,7 @@ Public Class Form1
         ' seconds before Timer1_Tick clears the preview.
         Timer1.Start()
     End Sub
-    Public Function WebBrouserclear()
+    Public Function WebBrowserclear()
         ' Blanking the preview and unloading unused COM libraries lets the viewer let go of the
         ' PDF, so a following move, rename or delete does not fail with an IOException.
         WebBrowser1.Navigate("about:blank")
@@ -238,7 +238,7 @@ Public Class Form1
         'タイムアウトシタラタイマー中止とWEBブラウザクリア
 
         Timer1.Enabled = False
-        Me.WebBrouserclear()
+        Me.WebBrowserclear()
     End Sub
     'リストボックスの更新
     Public Sub filelistrenew(ByVal path)
@@ -317,13 +317,13 @@ Public Class Form1
     End Sub
     'コンテキストメニュー ＝　移動メニュー押下
     Private Sub 移動ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 移動ToolStripMenuItem.Click
-        Dim tmp
-        tmp = Me.folderselectdialog
-        If tmp Is "" Then
+        Dim folder
+        folder = Me.folderselectdialog
+        If folder Is "" Then
         Else
 
             'プレビューモードでそのファイルを開放している場合
-            WebBrouserclear() ' ⇒ プレビューモードを開放
+            WebBrowserclear() ' ⇒ プレビューモードを開放
             'フォルダを指定してそこに移動
 
             Dim files() As String = Nothing
@@ -337,7 +337,7 @@ Public Class Form1
                 Try
                     ' Each file is tried on its own; only IOException is caught, so any other
                     ' exception skips the remaining files and the refresh.
-                    System.IO.File.Move(faxfolder & "\" & files(i), tmp.ToString & "\" & files(i))
+                    System.IO.File.Move(faxfolder & "\" & files(i), folder.ToString & "\" & files(i))
                 Catch ex As IO.IOException
                     MsgBox("削除できませんでした。他のユーザー閲覧中。")
                 End Try
@@ -349,7 +349,7 @@ Public Class Form1
     'コンテキストメニュー ＝　名前変更押下
     Private Sub 名前の変更ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 名前の変更ToolStripMenuItem.Click
         'プレビューモードでそのファイルを開放している場合
-        Me.WebBrouserclear() ' ⇒ プレビューモードを開放
+        Me.WebBrowserclear() ' ⇒ プレビューモードを開放
 
 
         Dim files() As String = Nothing
@@ -381,7 +381,7 @@ Public Class Form1
     'コンテキストメニュー ＝　削除押下
     Private Sub 削除ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 削除ToolStripMenuItem.Click
         'プレビューモードでそのファイルを開放している場合
-        Me.WebBrouserclear() ' ⇒ プレビューモードを開放
+        Me.WebBrowserclear() ' ⇒ プレビューモードを開放
 
         Dim files() As String = Nothing
         ' メッセージの間に監視の知らせで一覧が作り直されるので、選択を先に写しておく。
@@ -452,7 +452,7 @@ Public Class Form1
         Me.ContextMenuStrip2.Close()
     End Sub
     'メニューが終わらない
-    Private Sub test() Handles ContextMenuStrip2.MouseLeave
+    Private Sub ContextMenuStrip2_MouseLeave() Handles ContextMenuStrip2.MouseLeave
         Me.ContextMenuStrip2.Close()
     End Sub
 End Class
