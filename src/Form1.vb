@@ -222,14 +222,14 @@ Public Class Form1
         ' seconds before Timer1_Tick clears the preview.
         Timer1.Start()
     End Sub
-    Public Function WebBrowserclear()
+    Public Sub WebBrowserclear()
         ' Blanking the preview and unloading unused COM libraries lets the viewer let go of the
         ' PDF, so a following move, rename or delete does not fail with an IOException.
         WebBrowser1.Navigate("about:blank")
         ' DoEvents lets the about:blank navigation run before the libraries are freed.
         Application.DoEvents()
         CoFreeUnusedLibraries()
-    End Function
+    End Sub
 
 
     <System.Runtime.InteropServices.DllImport("ole32.dll", CharSet:=System.Runtime.InteropServices.CharSet.Ansi, ExactSpelling:=True, SetLastError:=True)> Public Shared Sub CoFreeUnusedLibraries()
@@ -308,11 +308,9 @@ Public Class Form1
     Public Sub messagebox(ByVal bun)
         'メッセージボックスを表示するスタンドアロン関数
         With CreateObject("WScript.Shell")
-            Dim i As Integer
-            i = 4
             ' Arguments are the text, a 4-second auto-close timeout, the title and button type 3
             ' (Yes/No/Cancel); the button pressed is ignored.
-            .Popup(bun, i, "FAX格納通知ツール", 3)
+            .Popup(bun, 4, "FAX格納通知ツール", 3)
         End With
     End Sub
     'コンテキストメニュー ＝　移動メニュー押下
@@ -337,7 +335,7 @@ Public Class Form1
                 Try
                     ' Each file is tried on its own; only IOException is caught, so any other
                     ' exception skips the remaining files and the refresh.
-                    System.IO.File.Move(faxfolder & "\" & files(i), folder.ToString & "\" & files(i))
+                    System.IO.File.Move(faxfolder & "\" & files(i), folder & "\" & files(i))
                 Catch ex As IO.IOException
                     MsgBox("削除できませんでした。他のユーザー閲覧中。")
                 End Try
